@@ -176,7 +176,7 @@ Public Class CydeTec_Step1
         End Set
     End Property
 
-    Public WriteOnly Property LoginUserUID() As Integer
+    Public WriteOnly Property LoginUserUID() As Integer Implements IStep1View.LoginUserUID
         Set(ByVal value As Integer)
             ' Set unique identifier id
             UniqueIdentifierID = value
@@ -690,7 +690,7 @@ Public Class CydeTec_Step1
         trEmailPasswword.Visible = False
         trEmailConfirm.Visible = False
         trEmailNote.Visible = False
-        trAnswerNote.Visible = False
+        trQuestionAnswer.Visible = False
         trAnswerNote.Visible = False
 
         ' Retrieve the existing user information for the authenticated user

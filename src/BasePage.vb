@@ -1,0 +1,7 @@
+Namespace MinoLix.Web.UI
+
+    Public Class BasePage
+        Inherits System.Web.UI.Page
+    End Class
+
+End Namespace
