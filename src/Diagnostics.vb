@@ -1,4 +1,5 @@
 Imports System.Configuration
+Imports System.Net.Configuration
 Imports System.Net.Mail
 Imports System.Web
 
@@ -21,11 +22,13 @@ Namespace MinoLix.Web
             HttpContext.Current.Trace.Write(category, method & " " & data)
         End Sub
 
-        ' Mails the error, with the page and the address asked for, through the smtp settings of web.config
+        ' Mails the error, with the page and the address asked for, to the pickup folder of web.config's smtp settings
+        ' (Mono's SmtpClient reads no delivery method from them)
         Public Sub SendErrorEmail(ByVal ex As Exception)
+            Dim smtp As SmtpSection = ConfigurationManager.GetSection("system.net/mailSettings/smtp")
             Dim body As String = "Page: " & PageName & vbCrLf & "Address: " & HttpContext.Current.Request.RawUrl & vbCrLf & vbCrLf & ex.ToString()
             Using mail As New MailMessage(ConfigurationManager.AppSettings("ErrorMailFrom"), ConfigurationManager.AppSettings("ErrorMailTo"), "Error on " & PageName, body)
-                Call New SmtpClient().Send(mail)
+                Call New SmtpClient() With {.DeliveryMethod = smtp.DeliveryMethod, .PickupDirectoryLocation = HttpContext.Current.Server.MapPath(smtp.SpecifiedPickupDirectory.PickupDirectoryLocation)}.Send(mail)
             End Using
         End Sub
 

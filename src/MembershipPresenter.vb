@@ -25,16 +25,16 @@ Namespace MinoLix.Web.Presenters
                     member = Membership.CreateUser(user.EmailAddress, user.Password, user.EmailAddress, user.SecurityQuestion, user.SecurityQuestionAnswer, True, Nothing)
                     If member Is Nothing Then Return
                     FormsAuthentication.SetAuthCookie(member.UserName, False)
-                    Db.Execute(conn, "INSERT INTO Member (UserID, LoginName) VALUES (@p0, @p1)", member.ProviderUserKey.ToString(), member.UserName)
+                    Db.Execute(conn, "INSERT INTO Member (LoginName) VALUES (@p0)", member.UserName)
                 End If
                 Db.Execute(conn, "UPDATE Member SET FirstName = @p1, LastName = @p2, Address = @p3, ApartmentSuite = @p4, City = @p5, State = @p6, Zip = @p7, Phone = @p8 WHERE LoginName = @p0",
                            member.UserName, user.FirstName, user.LastName, user.Address, user.ApartmentSuite, user.City, user.State, user.Zip, user.Phone)
             End Using
         End Sub
 
-        ' The signed-in member's saved details
+        ' The signed-in member's saved details; the member's UserID is the login name
         Public Sub GetExistingUserInformation(ByVal login As UserLogin)
-            Using conn As DbConnection = Db.Open(), reader As DbDataReader = Db.Command(conn, "SELECT UserID, LoginName, FirstName, LastName, Address, ApartmentSuite, City, State, Zip, Phone FROM Member WHERE LoginName = @p0", login.LoginName).ExecuteReader()
+            Using conn As DbConnection = Db.Open(), reader As DbDataReader = Db.Command(conn, "SELECT LoginName, LoginName, FirstName, LastName, Address, ApartmentSuite, City, State, Zip, Phone FROM Member WHERE LoginName = @p0", login.LoginName).ExecuteReader()
                 If reader.Read() Then
                     _view.LoginUserInformation = New UserInformation With {.UserID = reader(0), .EmailAddress = reader(1), .FirstName = reader(2), .LastName = reader(3),
                         .Address = reader(4), .ApartmentSuite = reader(5), .City = reader(6), .State = reader(7), .Zip = reader(8), .Phone = reader(9)}

@@ -54,7 +54,7 @@ Namespace MinoLix.Web.Presenters
         ' The member's integer identifier
         Public Sub GetUniqueIdentifierID(ByVal userID As String)
             Using conn As DbConnection = Db.Open()
-                _view.LoginUserUID = Db.Scalar(conn, "SELECT IdentifierID FROM Member WHERE UserID = @p0", userID)
+                _view.LoginUserUID = Db.Scalar(conn, "SELECT IdentifierID FROM Member WHERE LoginName = @p0", userID)
             End Using
         End Sub
 
