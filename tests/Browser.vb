@@ -7,7 +7,7 @@ Public Class Browser
 
     Public Const Step1Url As String = "http://127.0.0.1:8080/step1.aspx"
 
-    Private ReadOnly _cookies As New CookieContainer
+    Public ReadOnly Property Cookies As New CookieContainer
 
     Public Property Page As String
     Public Property StatusCode As HttpStatusCode
@@ -36,7 +36,7 @@ Public Class Browser
     End Function
 
     Private Function Send(ByVal request As HttpWebRequest, ByVal body As String) As String
-        request.CookieContainer = _cookies
+        request.CookieContainer = Cookies
         request.AllowAutoRedirect = False
         If body IsNot Nothing Then
             request.Method = "POST"
@@ -59,14 +59,14 @@ Public Class Browser
         Return Page
     End Function
 
-    ' The fields the form would send: text, hidden and checked inputs, and each list's selected option
+    ' The fields the form would send: text, hidden and checked inputs, and each list's selected option; no button
     Public Function Fields() As Dictionary(Of String, String)
         Dim values As New Dictionary(Of String, String)
         For Each input As Match In Regex.Matches(Page, "<input ([^>]*)>")
             Dim attributes As Dictionary(Of String, String) = Regex.Matches(input.Groups(1).Value, "(\w+)=""([^""]*)""").Cast(Of Match).ToDictionary(Function(a) a.Groups(1).Value, Function(a) WebUtility.HtmlDecode(a.Groups(2).Value))
             Dim type As String = If(attributes.ContainsKey("type"), attributes("type"), "text")
-            If Not attributes.ContainsKey("name") OrElse type = "image" OrElse (type = "checkbox" AndAlso Not attributes.ContainsKey("checked")) Then Continue For
-            values(attributes("name")) = If(attributes.ContainsKey("value"), attributes("value"), "on")
+            If Not attributes.ContainsKey("name") OrElse type = "image" OrElse type = "submit" OrElse (type = "checkbox" AndAlso Not attributes.ContainsKey("checked")) Then Continue For
+            values(attributes("name")) = If(attributes.ContainsKey("value"), attributes("value"), If(type = "checkbox", "on", ""))
         Next
         For Each list As Match In Regex.Matches(Page, "<select name=""([^""]*)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
             Dim options As MatchCollection = Regex.Matches(list.Groups(2).Value, "<option( selected=""selected"")? value=""([^""]*)""")
