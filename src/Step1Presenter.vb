@@ -18,7 +18,7 @@ Namespace MinoLix.Web.Presenters
             _view.Promotions = Db.Items(Of Promotion)("SELECT PromotionID, Name FROM Promotion WHERE SiteID = @p0 AND StatusID = @p1 ORDER BY PromotionID", siteID, statusID)
         End Sub
 
-        ' The makes that have models in the year; promotionID -1 stands for every promotion
+        ' The makes that have models in the year; the vehicles are the same for every promotion
         Public Sub GetVehicleMakes(ByVal promotionID As Integer, ByVal yearID As Integer)
             _view.VehicleMakes = Db.Items(Of GenericListItem)("SELECT DISTINCT k.MakeID, k.Name FROM VehicleMake k JOIN VehicleModel m ON m.MakeID = k.MakeID WHERE m.YearID = @p0 ORDER BY k.Name", yearID)
         End Sub

@@ -1,17 +1,26 @@
-Imports System.Diagnostics
 Imports System.IO
+Imports Mono.Data.Sqlite
 
-' The started site's data folder: its database, read and changed with sqlite3, and its mail pickup folder
+' The started site's data folder: its database and its mail pickup folder
 Public Class Site
 
     Public Shared ReadOnly AppData As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../src/App_Data"))
 
-    Public Shared Function Sql(ByVal query As String) As String
-        Dim info As New ProcessStartInfo("sqlite3", """" & Path.Combine(AppData, "aspnetdb.sqlite") & """ """ & query & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using process As Process = Process.Start(info)
-            Dim output As String = process.StandardOutput.ReadToEnd().Trim()
-            process.WaitForExit()
-            Return output
+    ' The rows a query returns, a line each with its columns joined by |; values go in as @p0, @p1...
+    Public Shared Function Sql(ByVal query As String, ByVal ParamArray values() As Object) As String
+        Using conn As New SqliteConnection("Data Source=" & Path.Combine(AppData, "aspnetdb.sqlite")), command As SqliteCommand = conn.CreateCommand()
+            conn.Open()
+            command.CommandText = query
+            For i As Integer = 0 To values.Length - 1
+                command.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Dim rows As New List(Of String)
+            Using reader As SqliteDataReader = command.ExecuteReader()
+                While reader.Read()
+                    rows.Add(String.Join("|", Enumerable.Range(0, reader.FieldCount).Select(Function(c) reader(c).ToString())))
+                End While
+            End Using
+            Return String.Join(vbLf, rows)
         End Using
     End Function
 

@@ -80,7 +80,7 @@ Public Class NextTests
         form(field) = name
         browser.PressNext(form)
         Assert.Contains(message, browser.Text())
-        Assert.Equal("0", Site.Sql("SELECT COUNT(*) FROM Users WHERE Username = '" & form("txtEmail") & "'"))
+        Assert.Equal("0", Site.Sql("SELECT COUNT(*) FROM Users WHERE Username = @p0", form("txtEmail")))
     End Sub
 
     <Fact>
@@ -126,10 +126,10 @@ Public Class NextTests
         Assert.Equal(HttpStatusCode.Found, browser.StatusCode)
         Assert.Equal("/CydeTec/User/Step2.aspx?adr=0", browser.Location)
         Dim email As String = form("txtEmail")
-        Assert.Equal("Ann|O'Hara-Smith|12 MAIN ST|Springfield|IL|62701|555-123-4567", Site.Sql("SELECT FirstName, LastName, Address, City, State, Zip, Phone FROM Member WHERE LoginName = '" & email & "'"))
-        Dim cart As String = Site.Sql("SELECT CartID FROM Cart WHERE CreateUser = '" & email & "' AND PromotionID = 1")
-        Assert.Equal("1:2026 2:1 3:2 4:1 5:2 6:1 7:2 8:3 9:4 10:1 11:2 12:2 12:4", Site.Sql("SELECT group_concat(Number || ':' || SelectedValue, ' ') FROM (SELECT * FROM CartAnswer WHERE CartID = " & cart & " ORDER BY Number, SelectedValue)"))
-        Assert.Equal("CartID|" & cart & vbLf & "PromotionID|1" & vbLf & "SubmissionID|0", Site.Sql("SELECT Name, Value FROM ProfileValue WHERE UserName = '" & email & "' ORDER BY Name"))
+        Assert.Equal("Ann|O'Hara-Smith|12 MAIN ST|Springfield|IL|62701|555-123-4567", Site.Sql("SELECT FirstName, LastName, Address, City, State, Zip, Phone FROM Member WHERE LoginName = @p0", email))
+        Dim cart As String = Site.Sql("SELECT CartID FROM Cart WHERE CreateUser = @p0 AND PromotionID = 1", email)
+        Assert.Equal("1:2026 2:1 3:2 4:1 5:2 6:1 7:2 8:3 9:4 10:1 11:2 12:2 12:4", Site.Sql("SELECT group_concat(Number || ':' || SelectedValue, ' ') FROM (SELECT * FROM CartAnswer WHERE CartID = @p0 ORDER BY Number, SelectedValue)", cart))
+        Assert.Equal("CartID|" & cart & vbLf & "PromotionID|1" & vbLf & "SubmissionID|0", Site.Sql("SELECT Name, Value FROM ProfileValue WHERE UserName = @p0 ORDER BY Name", email))
         ' Signed in: Step 1 opens as the member's
         browser.Open()
         Assert.DoesNotContain("txtEmail", browser.Page)
@@ -159,8 +159,8 @@ Public Class NextTests
         browser.Open()
         browser.PressNext(Page({"ddlAge", "3"}, {"txtfirstName", "Anna"}))
         Assert.Equal("/CydeTec/User/Step2.aspx?adr=0", browser.Location)
-        Assert.Equal("Anna", Site.Sql("SELECT FirstName FROM Member WHERE LoginName = '" & email & "'"))
-        Assert.Equal("1|3", Site.Sql("SELECT COUNT(DISTINCT c.CartID), max(a.SelectedValue) FROM Cart c JOIN CartAnswer a ON a.CartID = c.CartID AND a.Number = 7 WHERE c.CreateUser = '" & email & "'"))
+        Assert.Equal("Anna", Site.Sql("SELECT FirstName FROM Member WHERE LoginName = @p0", email))
+        Assert.Equal("1|3", Site.Sql("SELECT COUNT(DISTINCT c.CartID), max(a.SelectedValue) FROM Cart c JOIN CartAnswer a ON a.CartID = c.CartID AND a.Number = 7 WHERE c.CreateUser = @p0", email))
     End Sub
 
     <Fact>
