@@ -10,7 +10,7 @@ mkdir -p src/App_Data/Mail .run/tmp
 PIDS=()
 trap 'kill "${PIDS[@]}" 2>/dev/null; wait' EXIT
 dotnet stubs/usps/bin/Debug/net10.0/Usps.dll & PIDS+=($!)
-(cd src && PATH="$ROOT/stubs:$PATH" MONO_IOMAP=all exec fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:9000) & PIDS+=($!)
+(cd src && PATH="$ROOT/stubs:$PATH" exec fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:9000) & PIDS+=($!)
 nginx -p "$ROOT/.run/" -c "$ROOT/nginx.conf" -g 'daemon off;' & PIDS+=($!)
 echo "Started: http://127.0.0.1:8080/step1.aspx (PIDs ${PIDS[*]})"
 wait

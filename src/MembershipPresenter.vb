@@ -34,10 +34,10 @@ Namespace MinoLix.Web.Presenters
 
         ' The signed-in member's saved details; the member's UserID is the login name
         Public Sub GetExistingUserInformation(ByVal login As UserLogin)
-            Using conn As DbConnection = Db.Open(), reader As DbDataReader = Db.Command(conn, "SELECT LoginName, LoginName, FirstName, LastName, Address, ApartmentSuite, City, State, Zip, Phone FROM Member WHERE LoginName = @p0", login.LoginName).ExecuteReader()
+            Using conn As DbConnection = Db.Open(), reader As DbDataReader = Db.Command(conn, "SELECT LoginName, FirstName, LastName, Address, ApartmentSuite, City, State, Zip, Phone FROM Member WHERE LoginName = @p0", login.LoginName).ExecuteReader()
                 If reader.Read() Then
-                    _view.LoginUserInformation = New UserInformation With {.UserID = reader(0), .EmailAddress = reader(1), .FirstName = reader(2), .LastName = reader(3),
-                        .Address = reader(4), .ApartmentSuite = reader(5), .City = reader(6), .State = reader(7), .Zip = reader(8), .Phone = reader(9)}
+                    _view.LoginUserInformation = New UserInformation With {.UserID = reader(0), .EmailAddress = reader(0), .FirstName = reader(1), .LastName = reader(2),
+                        .Address = reader(3), .ApartmentSuite = reader(4), .City = reader(5), .State = reader(6), .Zip = reader(7), .Phone = reader(8)}
                 End If
             End Using
         End Sub
