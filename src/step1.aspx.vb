@@ -305,8 +305,12 @@ Public Class CydeTec_Step1
         prefix.Attributes.Add("onKeyDown", "TabNext(this,'down',3)")
         prefix.Attributes.Add("onKeyUp", "TabNext(this,'up',3,this.form." & extension.ClientID & ")")
 
-        'Make the Password value remain in the textbox after submit
-        txtPassword.Attributes.Add("value", txtPassword.Text)
+        'Make the Password value remain after submit, kept on the server and not in the page
+        If Page.IsPostBack AndAlso txtPassword.Text = String.Empty Then
+            txtPassword.Text = Session("password")
+        Else
+            Session("password") = txtPassword.Text
+        End If
 
         If Request.IsAuthenticated Then
 

@@ -80,6 +80,7 @@ Public Class NextTests
         form(field) = name
         browser.PressNext(form)
         Assert.Contains(message, browser.Text())
+        Assert.DoesNotContain(form("txtPassword"), browser.Page & Text.Encoding.UTF8.GetString(Convert.FromBase64String(browser.Fields()("__VIEWSTATE"))))
         Assert.Equal("0", Site.Sql("SELECT COUNT(*) FROM Users WHERE Username = @p0", form("txtEmail")))
     End Sub
 
