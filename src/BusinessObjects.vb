@@ -62,7 +62,7 @@ Namespace MinoLix.Web.BusinessObjects
     Public Class Step1ValidationItems
         Public Property FirstName As String
         Public Property Lastname As String
-        Public Property Vaid As Integer
+        Public Property Valid As Integer
     End Class
 
 End Namespace

@@ -42,11 +42,11 @@ Namespace MinoLix.Web.Presenters
         Public Sub ValidatePageData(ByVal items As Step1ValidationItems)
             Dim name As New Regex("^[\p{L} '\-.]*$")
             If Not name.IsMatch(items.FirstName) Then
-                items.Vaid = ValidationResult.InvalidFirstName
+                items.Valid = ValidationResult.InvalidFirstName
             ElseIf Not name.IsMatch(items.Lastname) Then
-                items.Vaid = ValidationResult.InvalidLastName
+                items.Valid = ValidationResult.InvalidLastName
             Else
-                items.Vaid = ValidationResult.Valid
+                items.Valid = ValidationResult.Valid
             End If
             _view.ValidateData = items
         End Sub

@@ -43,7 +43,7 @@
                 <asp:CompareValidator ID="CompareValidator1" runat="server" ControlToValidate="txtConfirmEmail" ControlToCompare="txtEmail" Display="None" ErrorMessage="Confirm Email Address must match Email Address." />
                 <ajaxToolkit:ValidatorCalloutExtender ID="ValidatorCalloutExtender16" runat="server" TargetControlID="CompareValidator1" /></td>
             </tr>
-            <tr id="trEmailPasswword" runat="server">
+            <tr id="trEmailPassword" runat="server">
                 <td colspan="2"><asp:TextBox ID="txtPassword" runat="server" TextMode="Password" MaxLength="50" />
                 <ajaxToolkit:TextBoxWatermarkExtender ID="TextBoxWatermarkExtender4" runat="server" TargetControlID="txtPassword" WatermarkText="*Password" />
                 <asp:RequiredFieldValidator ID="RequiredFieldValidator4" runat="server" ControlToValidate="txtPassword" Display="None" ErrorMessage="Password is required." />

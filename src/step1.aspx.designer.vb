@@ -150,9 +150,9 @@ Partial Public Class CydeTec_Step1
     Protected WithEvents ValidatorCalloutExtender17 As Global.AjaxControlToolkit.ValidatorCalloutExtender
 
     '''<summary>
-    '''trEmailPasswword control.
+    '''trEmailPassword control.
     '''</summary>
-    Protected WithEvents trEmailPasswword As Global.System.Web.UI.HtmlControls.HtmlTableRow
+    Protected WithEvents trEmailPassword As Global.System.Web.UI.HtmlControls.HtmlTableRow
 
     '''<summary>
     '''Label1 control.

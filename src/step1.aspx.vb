@@ -625,7 +625,7 @@ Public Class CydeTec_Step1
         valid.FirstName = txtfirstName.Text.Trim()
         valid.Lastname = txtLastName.Text.Trim()
 
-        valid.Vaid = 0
+        valid.Valid = 0
         'call presenter to validate Step1 Data        
         step1Presenter.ValidatePageData(valid)
 
@@ -691,7 +691,7 @@ Public Class CydeTec_Step1
         RequiredFieldValidator5.Enabled = False
         RequiredFieldValidator6.Enabled = False
         RequiredFieldValidator7.Enabled = False
-        trEmailPasswword.Visible = False
+        trEmailPassword.Visible = False
         trEmailConfirm.Visible = False
         trEmailNote.Visible = False
         trQuestionAnswer.Visible = False
@@ -743,13 +743,13 @@ Public Class CydeTec_Step1
         step1Presenter.GetPromotions(2, 2)
     End Sub
 
-    Protected Sub LoadVehicleMakeData(ByVal yearD As Integer)
+    Protected Sub LoadVehicleMakeData(ByVal yearID As Integer)
         Dim logData As String = String.Empty
-        logData = "yearD=" & yearD.ToString
+        logData = "yearID=" & yearID.ToString
         ' Trace information...
         Diagnostics.CurrentContext.AddTraceInfo(Me.GetType.Name, "LoadVehicleMakeData", logData)
         ' Load the vehicle makes...
-        step1Presenter.GetVehicleMakes(-1, yearD)
+        step1Presenter.GetVehicleMakes(-1, yearID)
     End Sub
 
     Protected Sub LoadVehicleModelData(ByVal promotionID As Integer, ByVal makeID As Integer, ByVal yearID As Integer)
@@ -847,7 +847,7 @@ Public Class CydeTec_Step1
     Protected Sub LoadValidatedData(ByVal dataReturn As Step1ValidationItems)
 
         ' Set the validation result...
-        Step1ValidationResult = dataReturn.Vaid
+        Step1ValidationResult = dataReturn.Valid
 
     End Sub
 
