@@ -315,7 +315,7 @@ Public Class CydeTec_Step1
         If Request.IsAuthenticated Then
 
             If Profile.CartID > 0 Then
-                CartID = Integer.Parse(Profile.CartID)
+                CartID = Profile.CartID
             Else
                 CartID = 0
             End If
@@ -625,7 +625,7 @@ Public Class CydeTec_Step1
         valid.FirstName = txtfirstName.Text.Trim()
         valid.Lastname = txtLastName.Text.Trim()
 
-        valid.Valid = 0
+        valid.Valid = ValidationResult.Invalid
         'call presenter to validate Step1 Data        
         step1Presenter.ValidatePageData(valid)
 
@@ -744,8 +744,7 @@ Public Class CydeTec_Step1
     End Sub
 
     Protected Sub LoadVehicleMakeData(ByVal yearID As Integer)
-        Dim logData As String = String.Empty
-        logData = "yearID=" & yearID.ToString
+        Dim logData As String = "yearID=" & yearID.ToString
         ' Trace information...
         Diagnostics.CurrentContext.AddTraceInfo(Me.GetType.Name, "LoadVehicleMakeData", logData)
         ' Load the vehicle makes...
@@ -753,8 +752,7 @@ Public Class CydeTec_Step1
     End Sub
 
     Protected Sub LoadVehicleModelData(ByVal promotionID As Integer, ByVal makeID As Integer, ByVal yearID As Integer)
-        Dim logData As String = String.Empty
-        logData = "promotionID=" & promotionID.ToString
+        Dim logData As String = "promotionID=" & promotionID.ToString
         logData &= ";makeID=" & makeID.ToString
         logData &= ";yearID=" & yearID.ToString
         ' Trace information...
@@ -764,8 +762,7 @@ Public Class CydeTec_Step1
     End Sub
 
     Protected Sub LoadSurveyData(ByVal promotionID As Integer)
-        Dim logData As String = String.Empty
-        logData = "promotionID=" & promotionID.ToString
+        Dim logData As String = "promotionID=" & promotionID.ToString
         ' Trace information...
         Diagnostics.CurrentContext.AddTraceInfo(Me.GetType.Name, "LoadSurveyData", logData)
         ' Load the survey data...
@@ -913,8 +910,7 @@ Public Class CydeTec_Step1
 
     Protected Sub DisplaySurveyConfigurables(ByVal configurables As List(Of SurveyQuestion))
         ' Trace information...
-        Dim logData As String = String.Empty
-        logData = "configurables=" & configurables.ToString
+        Dim logData As String = "configurables=" & configurables.ToString
         Diagnostics.CurrentContext.AddTraceInfo(Me.GetType.Name, "DisplaySurveyConfigurables", logData)
         ' Show/hide and display the labels based on the selected promotion
 
