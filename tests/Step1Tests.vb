@@ -4,7 +4,7 @@ Imports Xunit
 ' The tests share one started site and its database: one at a time
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' The jobs of Step 1, through the started site
+' Opening Step 1 and its survey lists, through the started site
 Public Class Step1Tests
 
     <Fact>
@@ -51,7 +51,7 @@ Public Class Step1Tests
 
 End Class
 
-' Jobs 4 to 11: Next, its checks, the address check, the save, the returning member and the error mail
+' Next, its checks, the address check, the save, the returning member and the error mail
 Public Class NextTests
 
     Private Shared Function Page(ByVal ParamArray fields()() As String) As Dictionary(Of String, String)
